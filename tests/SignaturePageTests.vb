@@ -1,0 +1,85 @@
+Imports System.IO
+Imports Mono.Data.Sqlite
+Imports Xunit
+
+Public Class SignaturePageTests
+    Implements IClassFixture(Of Site)
+
+    Private Const Doctor As String = "TEST01"
+    Private ReadOnly _site As Site
+
+    Public Sub New(site As Site)
+        _site = site
+    End Sub
+
+    Private Sub SetStrongPasswordRule(value As String)
+        Using connection As New SqliteConnection("Data Source=" & Path.Combine(_site.Root, "src", "App_Data", "Signature.db"))
+            connection.Open()
+            Using command As New SqliteCommand("UPDATE LOCAL_HOSPITAL SET HOC_STRONGPWD = @value", connection)
+                command.Parameters.AddWithValue("@value", value)
+                command.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Private Shared Function Png(width As Integer, height As Integer) As Byte()
+        Using image As New System.Drawing.Bitmap(width, height), stream As New MemoryStream()
+            image.Save(stream, System.Drawing.Imaging.ImageFormat.Png)
+            Return stream.ToArray()
+        End Using
+    End Function
+
+    ' J1: the page after sign-in, with the stored strong-password setting; without sign-in, the sign-in page.
+    <Fact>
+    Public Sub OpensThePageOnlyAfterSignIn()
+        Assert.Equal("/Login.aspx", New Browser(_site, signIn:=False).Send("/EMR/Signature.aspx").RequestMessage.RequestUri.AbsolutePath)
+
+        Dim user As New Browser(_site)
+        Assert.Equal("True", Browser.HiddenFields(user.Text("/EMR/Signature.aspx"))("hdnCheckStrongPass"))
+        SetStrongPasswordRule("False")
+        Try
+            Dim page As String = user.Text("/EMR/Signature.aspx")
+            Assert.Equal("False", Browser.HiddenFields(page)("hdnCheckStrongPass"))
+            Assert.Contains("var HoCode = 'H001';", page)
+            Assert.Contains("id=""txtOldPass""", page)
+        Finally
+            SetStrongPasswordRule("True")
+        End Try
+    End Sub
+
+    ' J3: a small image is previewed; another file type and an image over 280 x 80 are refused.
+    <Fact>
+    Public Sub UploadsOnlySmallImages()
+        Dim user As New Browser(_site)
+        Dim page As String = user.Text("/EMR/Signature.aspx")
+        Assert.Contains("src=""../Documents/Temp/small.png""", user.Upload(page, "small.png", Png(120, 40)))
+        Assert.True(File.Exists(Path.Combine(_site.Root, "src", "Documents", "Temp", "small.png")))
+        Assert.Contains("Uploaded file type is not allowed", user.Upload(page, "note.txt", New Byte() {104, 105}))
+        Assert.Contains("File Size is long", user.Upload(page, "large.png", Png(300, 100)))
+    End Sub
+
+    ' J4 and J5: a saved signature's password can be changed once; the old one then fails.
+    <Fact>
+    Public Sub SavesTheSignatureAndChangesItsPassword()
+        Dim user As New Browser(_site)
+        Dim page As String = user.Upload(user.Text("/EMR/Signature.aspx"), "signature.png", Png(100, 30))
+        Dim answer As String = user.Save(page, New Dictionary(Of String, String) From {
+            {"hidDoctorCode", Doctor}, {"txtPass", "Saved@123"}, {"txtConPass", "Saved@123"}, {"hdnPasswordValid", "True"}})
+        Assert.Contains("ShowSuccess();", answer)
+        Assert.Equal("Success", user.ChangePassword(Doctor, "Changed@123", "Saved@123"))
+        Assert.Equal("Failed", user.ChangePassword(Doctor, "Again@123", "Saved@123"))
+        Assert.Equal("Please Select a Doctor", user.ChangePassword("", "Again@123", "Changed@123"))
+    End Sub
+
+    ' J4: no doctor, no file, or a password that broke the rule, each stop the save with its message.
+    <Fact>
+    Public Sub RefusesToSaveWithoutDoctorFileOrValidPassword()
+        Dim user As New Browser(_site)
+        Dim page As String = user.Text("/EMR/Signature.aspx")
+        Assert.Contains("Please Select Doctor", user.Save(page, New Dictionary(Of String, String) From {{"hidDoctorCode", ""}}))
+        Assert.Contains("Please Choose File", user.Save(page, New Dictionary(Of String, String) From {{"hidDoctorCode", Doctor}}))
+        page = user.Upload(page, "signature.png", Png(100, 30))
+        Assert.Contains("Password must contain at least one number", user.Save(page, New Dictionary(Of String, String) From {
+            {"hidDoctorCode", Doctor}, {"txtPass", "weak"}, {"txtConPass", "weak"}, {"hdnPasswordValid", "False"}}))
+    End Sub
+End Class
