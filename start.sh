@@ -6,8 +6,8 @@ set -euo pipefail
 here=$(cd "$(dirname "$0")" && pwd)
 port=${PORT:-8080}
 fcgi_port=${FCGI_PORT:-$((port + 1))}
-dotnet build "$here/src/App.vbproj" -nologo -v q -clp:NoSummary >&2
-dotnet build "$here/stubs/Stubs.vbproj" -nologo -v q -clp:NoSummary >&2
+dotnet build "$here/src/App.vbproj" -nologo -v q >&2
+dotnet build "$here/stubs/Stubs.vbproj" -nologo -v q >&2
 run=$(mktemp -d)
 chmod 755 "$run"
 sed -e "s|@RUN@|$run|g" -e "s|@SITE@|$here/src|g" -e "s|@PORT@|$port|g" -e "s|@FCGI_PORT@|$fcgi_port|g" "$here/nginx.conf" > "$run/nginx.conf"

@@ -100,7 +100,7 @@ Public Class EMR_Signature
 
                 If hdnPasswordValid.Value = "False" Then
                     RunScript("ShowError('Warning','Password must contain at least one number,one special character,one uppercase and lowercase letter, and at least 8 or more characters.');", False)
-                    Me.txtNewPass.Focus()
+                    Me.txtPass.Focus()
                     Exit Sub
                 End If
 

@@ -47,7 +47,7 @@ Public Class SignaturePageTests
         End Try
     End Sub
 
-    ' J3: a small image is previewed; another file type and an image over 280 x 80 are refused.
+    ' J3: a small image is previewed; another file type and an image over 280 x 80 are refused; a broken image is logged.
     <Fact>
     Public Sub UploadsOnlySmallImages()
         Dim user As New Browser(_site)
@@ -56,6 +56,10 @@ Public Class SignaturePageTests
         Assert.True(File.Exists(Path.Combine(_site.Root, "src", "Documents", "Temp", "small.png")))
         Assert.Contains("Uploaded file type is not allowed", user.Upload(page, "note.txt", New Byte() {104, 105}))
         Assert.Contains("File Size is long", user.Upload(page, "large.png", Png(300, 100)))
+        Dim log As String = Path.Combine(_site.Root, "src", "App_Data", "ErrorLog.txt")
+        Dim logged As Integer = If(File.Exists(log), File.ReadAllText(log).Length, 0)
+        user.Upload(page, "broken.png", New Byte() {104, 105})
+        Assert.Contains("Method : btnUploadImage_Click", File.ReadAllText(log).Substring(logged))
     End Sub
 
     ' J4 and J5: a saved signature's password can be changed once; the old one then fails.
