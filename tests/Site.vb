@@ -52,7 +52,7 @@ End Class
 
 ''' <summary>One browser session on the site: cookies, and the page's form fields as it posts them.</summary>
 Public Class Browser
-    Public ReadOnly Client As New HttpClient(New HttpClientHandler With {.CookieContainer = New CookieContainer()})
+    Private ReadOnly _client As New HttpClient(New HttpClientHandler With {.CookieContainer = New CookieContainer()})
     Private ReadOnly _site As Site
 
     Public Sub New(site As Site, Optional signIn As Boolean = True)
@@ -65,7 +65,7 @@ Public Class Browser
     Public Function Send(path As String, Optional content As HttpContent = Nothing, Optional ajax As Boolean = False) As HttpResponseMessage
         Dim request As New HttpRequestMessage(If(content Is Nothing, HttpMethod.Get, HttpMethod.Post), _site.BaseUrl & path) With {.Content = content}
         If ajax Then request.Headers.Add("X-MicrosoftAjax", "Delta=true")
-        Return Client.SendAsync(request).Result
+        Return _client.SendAsync(request).Result
     End Function
 
     Public Function Text(path As String, Optional content As HttpContent = Nothing, Optional ajax As Boolean = False) As String
