@@ -15,10 +15,11 @@ Public Class EMR_Signature
 
     Protected Sub btnUploadImage_Click(sender As Object, e As EventArgs) Handles btnUploadImage.Click
 
+        Dim uploadName As String = ""
         Try
             If FileUpload1.HasFile Then
 
-                Dim uploadName As String = System.IO.Path.GetFileName(FileUpload1.FileName)
+                uploadName = Guid.NewGuid().ToString("N") & "_" & System.IO.Path.GetFileName(FileUpload1.FileName)
 
                 Dim fileExt As String = System.IO.Path.GetExtension(uploadName)
 
@@ -51,6 +52,8 @@ Public Class EMR_Signature
         Catch ex As Exception
             Dim objError As New GenFunction
             objError.AddToLogFile("Method : " & MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+            If File.Exists(Server.MapPath("..") & "/Documents/Temp/" & uploadName) Then File.Delete(Server.MapPath("..") & "/Documents/Temp/" & uploadName)
+            RunScript("ShowError('Warning','Uploaded file is not a valid image');", True)
         End Try
 
     End Sub
@@ -72,6 +75,8 @@ Public Class EMR_Signature
         txtPass.Value = ""
         txtConPass.Value = ""
         imgUpload.Src = ""
+        hidDoctorCode.Value = ""
+        Me.ViewState("FileName") = ""
     End Sub
 
     Protected Sub btSave_Click(sender As Object, e As EventArgs) Handles btSave.Click
@@ -140,7 +145,7 @@ Public Class EMR_Signature
         Return bytes
     End Function
 
-    <System.Web.Services.WebMethod()> _
+    <System.Web.Services.WebMethod(EnableSession:=True)> _
     Public Shared Function ChangePassword(paramData As Dictionary(Of String, String)) As String
 
         Dim bll As New SignatureBLL
@@ -149,10 +154,14 @@ Public Class EMR_Signature
 
         Try
 
+            If HttpContext.Current.Session("UserCode") Is Nothing Then
+                Return "Session expired, please sign in again"
+            End If
+
             If paramData("DoCode") <> "" Then
                 dto.Password = paramData("Password")
                 dto.DOCODE = paramData("DoCode")
-                dto.UserCode = paramData("UserCode")
+                dto.UserCode = HttpContext.Current.Session("UserCode")
                 dto.OldPassword = paramData("OldPassword")
 
                 If bll.ChangePassword(dto) = True Then

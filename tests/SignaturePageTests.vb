@@ -1,5 +1,6 @@
 Imports System.IO
 Imports Mono.Data.Sqlite
+Imports System.Text.RegularExpressions
 Imports Xunit
 
 Public Class SignaturePageTests
@@ -21,6 +22,16 @@ Public Class SignaturePageTests
             End Using
         End Using
     End Sub
+
+    Private Function StoredSignature(doctor As String) As Byte()
+        Using connection As New SqliteConnection("Data Source=" & Path.Combine(_site.Root, "src", "App_Data", "Signature.db"))
+            connection.Open()
+            Using command As New SqliteCommand("SELECT SIGNATURE FROM SIGNATURE WHERE DOCODE = @doctor", connection)
+                command.Parameters.AddWithValue("@doctor", doctor)
+                Return CType(command.ExecuteScalar(), Byte())
+            End Using
+        End Using
+    End Function
 
     Private Shared Function Png(width As Integer, height As Integer) As Byte()
         Using image As New System.Drawing.Bitmap(width, height), stream As New MemoryStream()
@@ -52,8 +63,8 @@ Public Class SignaturePageTests
     Public Sub UploadsOnlySmallImages()
         Dim user As New Browser(_site)
         Dim page As String = user.Text("/EMR/Signature.aspx")
-        Assert.Contains("src=""../Documents/Temp/small.png""", user.Upload(page, "small.png", Png(120, 40)))
-        Assert.True(File.Exists(Path.Combine(_site.Root, "src", "Documents", "Temp", "small.png")))
+        Dim preview As String = Regex.Match(user.Upload(page, "small.png", Png(120, 40)), "src=""../Documents/Temp/([0-9a-f]{32}_small.png)""").Groups(1).Value
+        Assert.True(File.Exists(Path.Combine(_site.Root, "src", "Documents", "Temp", preview)))
         Assert.Contains("Uploaded file type is not allowed", user.Upload(page, "note.txt", New Byte() {104, 105}))
         Assert.Contains("File Size is long", user.Upload(page, "large.png", Png(300, 100)))
         Dim log As String = Path.Combine(_site.Root, "src", "App_Data", "ErrorLog.txt")
@@ -62,14 +73,20 @@ Public Class SignaturePageTests
         Assert.Contains("Method : btnUploadImage_Click", File.ReadAllText(log).Substring(logged))
     End Sub
 
-    ' J4 and J5: a saved signature's password can be changed once; the old one then fails.
+    ' J4 and J5: the user's own upload is saved, and the form is then cleared; a saved signature's
+    ' password can be changed once, only after sign-in; the old one then fails.
     <Fact>
     Public Sub SavesTheSignatureAndChangesItsPassword()
-        Dim user As New Browser(_site)
+        Dim user As New Browser(_site), other As New Browser(_site)
         Dim page As String = user.Upload(user.Text("/EMR/Signature.aspx"), "signature.png", Png(100, 30))
+        other.Upload(other.Text("/EMR/Signature.aspx"), "signature.png", Png(50, 20))
         Dim answer As String = user.Save(page, New Dictionary(Of String, String) From {
             {"hidDoctorCode", Doctor}, {"txtPass", "Saved@123"}, {"txtConPass", "Saved@123"}, {"hdnPasswordValid", "True"}})
         Assert.Contains("ShowSuccess();", answer)
+        Assert.Equal(Png(100, 30), StoredSignature(Doctor))
+        Assert.Contains("Please Select Doctor", user.Save(answer, New Dictionary(Of String, String)))
+        Assert.Contains("Please Choose File", user.Save(answer, New Dictionary(Of String, String) From {{"hidDoctorCode", "TEST02"}}))
+        Assert.Equal("Session expired, please sign in again", New Browser(_site, signIn:=False).ChangePassword(Doctor, "Again@123", "Saved@123"))
         Assert.Equal("Success", user.ChangePassword(Doctor, "Changed@123", "Saved@123"))
         Assert.Equal("Failed", user.ChangePassword(Doctor, "Again@123", "Saved@123"))
         Assert.Equal("Please Select a Doctor", user.ChangePassword("", "Again@123", "Changed@123"))

@@ -72,11 +72,14 @@ Public Class Browser
         Return Send(path, content, ajax).Content.ReadAsStringAsync().Result
     End Function
 
-    ''' <summary>The hidden fields of a page, as the browser posts them back.</summary>
+    ''' <summary>The hidden fields of a page or of an async postback's answer, as the browser posts them back.</summary>
     Public Shared Function HiddenFields(html As String) As Dictionary(Of String, String)
         Dim fields As New Dictionary(Of String, String)
         For Each input As Match In Regex.Matches(html, "<input [^>]*type=""hidden""[^>]*>")
             fields(Regex.Match(input.Value, "name=""([^""]*)""").Groups(1).Value) = WebUtility.HtmlDecode(Regex.Match(input.Value, "value=""([^""]*)""").Groups(1).Value)
+        Next
+        For Each field As Match In Regex.Matches(html, "\|hiddenField\|([^|]*)\|([^|]*)\|")
+            fields(field.Groups(1).Value) = field.Groups(2).Value
         Next
         Return fields
     End Function
