@@ -13,25 +13,20 @@ Public Class SignaturePageTests
         _site = site
     End Sub
 
-    Private Sub SetStrongPasswordRule(value As String)
+    ''' <summary>Runs one statement on the site's store with @value set, and returns its first value.</summary>
+    Private Function QueryStore(sql As String, value As String) As Object
         Using connection As New SqliteConnection("Data Source=" & Path.Combine(_site.Root, "src", "App_Data", "Signature.db"))
             connection.Open()
-            Using command As New SqliteCommand("UPDATE LOCAL_HOSPITAL SET HOC_STRONGPWD = @value", connection)
+            Using command As New SqliteCommand(sql, connection)
                 command.Parameters.AddWithValue("@value", value)
-                command.ExecuteNonQuery()
-            End Using
-        End Using
-    End Sub
-
-    Private Function StoredSignature(doctor As String) As Byte()
-        Using connection As New SqliteConnection("Data Source=" & Path.Combine(_site.Root, "src", "App_Data", "Signature.db"))
-            connection.Open()
-            Using command As New SqliteCommand("SELECT SIGNATURE FROM SIGNATURE WHERE DOCODE = @doctor", connection)
-                command.Parameters.AddWithValue("@doctor", doctor)
-                Return CType(command.ExecuteScalar(), Byte())
+                Return command.ExecuteScalar()
             End Using
         End Using
     End Function
+
+    Private Sub SetStrongPasswordRule(value As String)
+        QueryStore("UPDATE LOCAL_HOSPITAL SET HOC_STRONGPWD = @value", value)
+    End Sub
 
     Private Shared Function Png(width As Integer, height As Integer) As Byte()
         Using image As New System.Drawing.Bitmap(width, height), stream As New MemoryStream()
@@ -83,7 +78,7 @@ Public Class SignaturePageTests
         Dim answer As String = user.Save(page, New Dictionary(Of String, String) From {
             {"hidDoctorCode", Doctor}, {"txtPass", "Saved@123"}, {"txtConPass", "Saved@123"}, {"hdnPasswordValid", "True"}})
         Assert.Contains("ShowSuccess();", answer)
-        Assert.Equal(Png(100, 30), StoredSignature(Doctor))
+        Assert.Equal(Png(100, 30), QueryStore("SELECT SIGNATURE FROM SIGNATURE WHERE DOCODE = @value", Doctor))
         Assert.Contains("Please Select Doctor", user.Save(answer, New Dictionary(Of String, String)))
         Assert.Contains("Please Choose File", user.Save(answer, New Dictionary(Of String, String) From {{"hidDoctorCode", "TEST02"}}))
         Assert.Equal("Session expired, please sign in again", New Browser(_site, signIn:=False).ChangePassword(Doctor, "Again@123", "Saved@123"))
