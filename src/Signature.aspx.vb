@@ -83,7 +83,6 @@ Public Class EMR_Signature
 
         Try
 
-            Dim objDb As New ClassDbFunctions
             Dim dtoSign As New SignatureDto
             Dim bllSign As New SignatureBLL
             Dim ImgArr As Byte()
@@ -149,7 +148,6 @@ Public Class EMR_Signature
     Public Shared Function ChangePassword(paramData As Dictionary(Of String, String)) As String
 
         Dim bll As New SignatureBLL
-        Dim objError As New GenFunction
         Dim dto As New SignatureDto
 
         Try
