@@ -128,11 +128,11 @@ Public Class EMR_Signature
         End Try
     End Sub
 
-    Private Sub RunScript(ByVal [Script] As String, Optional ByVal addScriptTag As Boolean = False)
+    Private Sub RunScript(ByVal Script As String, Optional ByVal addScriptTag As Boolean = False)
         If addScriptTag Then
-            [Script] = "$(document).ready(function() {   " & [Script] & "});"
+            Script = "$(document).ready(function() {   " & Script & "});"
         End If
-        System.Web.UI.ScriptManager.RegisterClientScriptBlock(Me, Me.[GetType](), DateTime.Now.ToString("yyyyMMddHHmmss") & Rnd(1500), [Script], True)
+        System.Web.UI.ScriptManager.RegisterClientScriptBlock(Me, Me.GetType(), DateTime.Now.ToString("yyyyMMddHHmmss") & Rnd(1500), Script, True)
     End Sub
 
     Private Function GetImgBytes(ByVal Filepath As String) As Byte()
